@@ -587,7 +587,7 @@ Public Class frmMain
                 FileOpen(99, Application.StartupPath + "\sauto.dat", OpenMode.Output)
                 Print(99, "auto")
                 FileClose(99)
-                objfso.CopyFile(My.Computer.FileSystem.CurrentDirectory & "\siauto.saf", "c:\", True)
+                objfso.CopyFile(My.Computer.FileSystem.CurrentDirectory & "\siauto.saf", "c:\autoexec.bat", True)
 
                 If intLog = 1 Then
                     FileOpen(1, Application.StartupPath + "\safe.log", OpenMode.Append)
@@ -675,7 +675,6 @@ Public Class frmMain
                 End If
             End If
         Next
-        gRunOnce = 0
     End Sub
     ''' <summary>
     ''' Ends processes that are new since the last baseline, but only after a removal, then makes
@@ -1576,8 +1575,10 @@ Public Class frmMain
         ' that lsProcesses holds the live list.
         If intVirus = 1 Then
             CompareProcesses()
+            ' gRunOnce, set by CompareList for a RunOnce key, is cleared once the warning was shown.
             If gRunOnce = 1 Then
                 frmRunWarning.ShowDialog()
+                gRunOnce = 0
             End If
         End If
         If intStartup = 1 Then
