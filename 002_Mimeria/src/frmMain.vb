@@ -288,6 +288,12 @@ Public Class frmMain
         GetFileLocations1("C:\Windows\StartMenu\Programs\Startup")
         GetFileLocations1("c:\Documents and Settings\" + strUser + "\Start Menu\Programs\Startup")
         GetFileLocations1("c:\Documents and Settings\All Users\Start Menu\Programs\Startup")
+        GetFileLocations1("1c:\Documents and Settings\" + strUser + "\Local Settings")
+        GetFileLocations1("1c:\Documents and Settings\" + strUser + "\Application Data")
+        GetFileLocations1("1c:\users\" + strUser + "\AppData")
+        GetFileLocations1("1c:\users\" + strUser + "\AppData\Roaming")
+        GetFileLocations1("1c:\users\" + strUser + "\AppData\LocalLow")
+        GetFileLocations1("1c:\users\" + strUser + "\AppData\Local")
 
         SaveFileInfo()
 
