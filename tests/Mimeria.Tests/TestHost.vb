@@ -16,6 +16,7 @@ Friend Module TestHost
     Friend ReadOnly StartupFolder As String = Path.Combine(Folder, "C:/ProgramData/Microsoft/Windows/Start Menu/Programs/Startup")
     Friend ReadOnly WindowsFolder As String = Path.Combine(Folder, "C:/Windows")
     Friend ReadOnly LogFile As String = Path.Combine(Folder, "safe.log")
+    Private mtmrAnswer As Timer
 
     ''' <summary>
     ''' A fresh drive C: with the stand-in Windows folder, autoexec.bat and an empty startup
@@ -23,6 +24,8 @@ Friend Module TestHost
     ''' </summary>
     Friend Sub Stage()
         CloseForms()
+        If mtmrAnswer IsNot Nothing Then mtmrAnswer.Dispose()
+        Environment.CurrentDirectory = Folder
         For Each strFile As String In Directory.GetFiles(Folder)
             If strFile.EndsWith(".saf") OrElse strFile.EndsWith(".dat") OrElse strFile.EndsWith(".log") OrElse strFile.EndsWith("config.dll") Then
                 File.Delete(strFile)
@@ -61,28 +64,34 @@ Friend Module TestHost
         Return frm
     End Function
 
-    Friend Sub CallPrivate(ByVal target As Object, ByVal strMethod As String)
-        target.GetType().GetMethod(strMethod, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, Nothing)
+    Friend Sub CallPrivate(ByVal target As Object, ByVal strMethod As String, ByVal ParamArray args() As Object)
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly
+        Dim objType As Type = target.GetType()
+        Do While objType.GetMethod(strMethod, flags) Is Nothing
+            objType = objType.BaseType
+        Loop
+        objType.GetMethod(strMethod, flags).Invoke(target, args)
     End Sub
 
     ''' <summary>Raises the timer's Tick event as its own ticking does.</summary>
     Friend Sub Tick(ByVal tmr As Timer)
-        GetType(Timer).GetMethod("OnTick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tmr, New Object() {EventArgs.Empty})
+        CallPrivate(tmr, "OnTick", EventArgs.Empty)
     End Sub
 
     ''' <summary>
-    ''' Answers the next modal window (a message box, a dialog or a form shown with ShowDialog)
-    ''' from inside its own message loop, and returns the names of the windows answered.
+    ''' Answers the next modal windows (message boxes, dialogs, forms shown with ShowDialog) from
+    ''' inside their own message loops, one result each, and returns the names of those answered.
     ''' </summary>
-    Friend Function Answer(ByVal result As DialogResult) As List(Of String)
+    Friend Function Answer(ByVal ParamArray results() As DialogResult) As List(Of String)
         Dim answered As New List(Of String)
         Dim tmr As New Timer With {.Interval = 100}
+        mtmrAnswer = tmr
         AddHandler tmr.Tick, Sub()
                                  For Each frm As Form In Application.OpenForms
                                      If frm.Modal Then
+                                         frm.DialogResult = results(answered.Count)
                                          answered.Add(frm.GetType().Name)
-                                         frm.DialogResult = result
-                                         tmr.Dispose()
+                                         If answered.Count = results.Length Then tmr.Dispose()
                                          Exit For
                                      End If
                                  Next
