@@ -675,6 +675,7 @@ Public Class frmMain
                         FileClose(1)
                     End If
                     NotifyIcon1.Icon = My.Resources.safered
+                    Timer2.Enabled = True
                     If intWarning = 1 Then
                         frmNotify.Show()
                     End If

@@ -24,6 +24,11 @@ Public Class MonitorTests
         Assert.True(Logged("Startup registry key deleted " & vbTab & "HKCU\" & RunKey & "\dropper"))
         Assert.NotSame(icoBefore, frm.NotifyIcon1.Icon)
         Assert.True(IsOpen(Of Mimeria.frmNotify)())
+        Dim icoRed = frm.NotifyIcon1.Icon
+        Assert.True(frm.Timer2.Enabled)
+        Tick(frm.Timer2)
+        Assert.NotSame(icoRed, frm.NotifyIcon1.Icon)
+        Assert.False(frm.Timer2.Enabled)
     End Sub
 
     <Fact>
@@ -160,18 +165,5 @@ Public Class MonitorTests
         Tick(frm.Timer1)
         Assert.Null(Registry.GetValue(HKCU & RunKey, "dropper2", Nothing))
         Assert.Empty(LogLines())
-    End Sub
-
-    <Fact>
-    Public Sub Timer2_TurnsTheIconBackAndStops()
-        Stage()
-        Dim frm = StartMain()
-        File.AppendAllText(HostsFile, "10.0.0.9 bank.example" & vbLf)
-        Tick(frm.Timer1)
-        Dim icoRed = frm.NotifyIcon1.Icon
-        Assert.True(frm.Timer2.Enabled)
-        Tick(frm.Timer2)
-        Assert.NotSame(icoRed, frm.NotifyIcon1.Icon)
-        Assert.False(frm.Timer2.Enabled)
     End Sub
 End Class
