@@ -148,6 +148,8 @@ Public Class TrayMenuTests
         frm.AboutToolStripMenuItem.PerformClick()
         Dim frmInfo = Application.OpenForms.OfType(Of Mimeria.frmAbout)().Single()
         Assert.Equal("Mimeria", frmInfo.lblTitle.Text)
+        Dim bytHelp = File.ReadAllBytes(Path.Combine(Application.StartupPath, "MimeRia.chm"))
+        Assert.Equal("ITSF", System.Text.Encoding.ASCII.GetString(bytHelp, 0, 4))
         frm.ExitToolStripMenuItem.PerformClick()
         Assert.True(frm.IsDisposed)
     End Sub
