@@ -38,7 +38,8 @@ Public Class frmLog
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         On Error Resume Next
         sdlg.Filter = "Tab Delimited Files (*.txt)|*.txt"
-        sdlg.ShowDialog()
+        ' A cancelled dialog keeps the last name, so only OK saves.
+        If sdlg.ShowDialog() <> DialogResult.OK Then Exit Sub
         ' An empty name means no file was chosen, so nothing is written.
         If sdlg.FileName <> "" Then
             FileOpen(1, sdlg.FileName, OpenMode.Output)
@@ -49,7 +50,12 @@ Public Class frmLog
         For i As Integer = 0 To Me.lv.Items.Count - 1
             PrintLine(1, Me.lv.Items(i).Text & vbTab & Me.lv.Items(i).SubItems(1).Text & vbTab & Me.lv.Items(i).SubItems(2).Text)
         Next
-        MsgBox("Save Complete", MsgBoxStyle.Information, "Complete")
+        ' Resume Next passes over a failed open or write, so Err tells whether the file was saved.
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "Error")
+        Else
+            MsgBox("Save Complete", MsgBoxStyle.Information, "Complete")
+        End If
         FileClose(1)
     End Sub
 
@@ -59,9 +65,9 @@ Public Class frmLog
         res = MsgBox("Are you sure you want to cler the log file (this cannot be undone once it is complete)?", MsgBoxStyle.YesNo, "Clear Log File - Confirm")
         If res = vbYes Then
             ' The file is deleted rather than emptied, so the next load finds no file and shows an
-            ' empty list.
+            ' empty list. A file that could not be deleted keeps its rows on show.
             Kill(Application.StartupPath & "\safe.log")
-            Me.lv.Items.Clear()
+            If Err.Number = 0 Then Me.lv.Items.Clear()
         End If
     End Sub
 

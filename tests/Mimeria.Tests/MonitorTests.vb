@@ -49,7 +49,7 @@ Public Class MonitorTests
         Registry.SetValue(HKCU & RunKey & "Once", "dropper", "C:\dropper.exe")
         Dim answered = Answer(DialogResult.OK)
         Tick(frm.Timer1)
-        Assert.Equal({"frmRunWarning"}, answered)
+        Assert.Equal({"MimeRia Warning"}, answered)
         Assert.Null(Registry.GetValue(HKCU & RunKey & "Once", "dropper", Nothing))
     End Sub
 

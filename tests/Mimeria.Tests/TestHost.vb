@@ -80,21 +80,27 @@ Friend Module TestHost
 
     ''' <summary>
     ''' Answers the next modal windows (message boxes, dialogs, forms shown with ShowDialog) from
-    ''' inside their own message loops, one result each, and returns the names of those answered.
+    ''' inside their own message loops, one result each, and returns the captions of those answered.
+    ''' The newest modal window is answered first; OK presses its accept button where it has one,
+    ''' as a file dialog takes a name only from its Save button; the press comes after this tick, as
+    ''' the timer does not tick inside its own handler. The results that an earlier call has not used
+    ''' are dropped.
     ''' </summary>
     Friend Function Answer(ByVal ParamArray results() As DialogResult) As List(Of String)
         Dim answered As New List(Of String)
+        If mtmrAnswer IsNot Nothing Then mtmrAnswer.Dispose()
         Dim tmr As New Timer With {.Interval = 100}
         mtmrAnswer = tmr
         AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms
-                                     If frm.Modal Then
-                                         frm.DialogResult = results(answered.Count)
-                                         answered.Add(frm.GetType().Name)
-                                         If answered.Count = results.Length Then tmr.Dispose()
-                                         Exit For
-                                     End If
-                                 Next
+                                 Dim frm = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal)
+                                 If frm Is Nothing Then Exit Sub
+                                 answered.Add(frm.Text)
+                                 If answered.Count = results.Length Then tmr.Dispose()
+                                 If results(answered.Count - 1) = DialogResult.OK AndAlso frm.AcceptButton IsNot Nothing Then
+                                     frm.BeginInvoke(New MethodInvoker(AddressOf frm.AcceptButton.PerformClick))
+                                 Else
+                                     frm.DialogResult = results(answered.Count - 1)
+                                 End If
                              End Sub
         tmr.Start()
         Return answered

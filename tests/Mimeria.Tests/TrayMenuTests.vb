@@ -86,6 +86,15 @@ Public Class TrayMenuTests
         frm.Button1.PerformClick()
         Assert.Equal(2, answered.Count)
         Assert.Equal({"Date" & vbTab & "Activity" & vbTab & "Target"}.Concat(LogRows), File.ReadAllLines(strSaved))
+        File.WriteAllText(strSaved, "kept")
+        Answer(DialogResult.Cancel, DialogResult.OK)
+        frm.Button1.PerformClick()
+        Assert.Equal("kept", File.ReadAllText(strSaved))
+        Using strmInUse As New FileStream(strSaved, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            answered = Answer(DialogResult.OK, DialogResult.OK, DialogResult.OK)
+            frm.Button1.PerformClick()
+        End Using
+        Assert.Equal("Error", answered.Last())
     End Sub
 
     <Fact>
