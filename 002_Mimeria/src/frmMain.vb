@@ -28,6 +28,11 @@ Public Class frmMain
             FileOpen(1, folder + "\Application Data\Google\Chrome\User Data\Default\Preferences", OpenMode.Input)
             FileOpen(2, folder + "\Application Data\Google\Chrome\User Data\Default\tmpPref.saf", OpenMode.Output)
         End If
+        ' A file that does not open would leave EOF failing for ever under Resume Next.
+        If Err.Number <> 0 Then
+            FileClose(1, 2)
+            Exit Sub
+        End If
         Do While Not EOF(1)
             LineText = LineInput(1)
             ' A line containing "homepage": is replaced whole by the saved baseline line. All
@@ -72,6 +77,7 @@ Public Class frmMain
         Else
             FileOpen(1, folder + "\Application Data\Mozilla\Firefox\profiles.ini", OpenMode.Input)
         End If
+        If Err.Number <> 0 Then Exit Sub
         Do While Not EOF(1)
             LineText = LineInput(1)
             findText = InStr(1, LineText, "Path=Profiles", CompareMethod.Binary)
@@ -95,6 +101,10 @@ Public Class frmMain
         Else
             FileOpen(1, folder + "\Application Data\Mozilla\Firefox\" & strProfile & "\prefs.js", OpenMode.Input)
             FileOpen(2, folder + "\Application Data\Mozilla\Firefox\" & strProfile & "\tmpPref.saf", OpenMode.Output)
+        End If
+        If Err.Number <> 0 Then
+            FileClose(1, 2)
+            Exit Sub
         End If
         Do While Not EOF(1)
             LineText = LineInput(1)
@@ -369,7 +379,12 @@ Public Class frmMain
             If Not isFound Then
                 strHive = lvBrowser.Items(lsCount).Text
                 strKey = lvBrowser.Items(lsCount).SubItems(1).Text
-                strValue = lvBrowser1.Items(lsCount).SubItems(2).Text
+                ' The saved data is taken from the baseline row with the same key and name; a value
+                ' that the baseline does not list was empty or missing, and is set back to empty.
+                strValue = ""
+                For lsCount1 = 0 To lvBrowser1.Items.Count - 1
+                    If LCase(lvBrowser1.Items(lsCount1).Text & "\" & lvBrowser1.Items(lsCount1).SubItems(1).Text) = LCase(strHive & "\" & strKey) Then strValue = lvBrowser1.Items(lsCount1).SubItems(2).Text
+                Next
 
                 ' The first column holds the full HKEY_ root path, which Registry.SetValue needs
                 ' as its key name. A String argument is written as a string value.
@@ -425,7 +440,7 @@ Public Class frmMain
                 FileOpen(99, Application.StartupPath + "\shost.dat", OpenMode.Output)
                 Print(99, "host")
                 FileClose(99)
-                objfso.CopyFile(My.Computer.FileSystem.CurrentDirectory & "\sihost.saf", strRoot & "\system32\drivers\etc\hosts", True)
+                objfso.CopyFile(Application.StartupPath & "\sihost.saf", strRoot & "\system32\drivers\etc\hosts", True)
 
                 If intLog = 1 Then
                     FileOpen(1, Application.StartupPath + "\safe.log", OpenMode.Append)
@@ -546,7 +561,7 @@ Public Class frmMain
                 FileOpen(99, Application.StartupPath + "\ssystem.dat", OpenMode.Output)
                 Print(99, "system")
                 FileClose(99)
-                objfso.CopyFile(My.Computer.FileSystem.CurrentDirectory & "\sisystem.saf", strRoot & "\system.ini", True)
+                objfso.CopyFile(Application.StartupPath & "\sisystem.saf", strRoot & "\system.ini", True)
 
                 If intLog = 1 Then
                     FileOpen(1, Application.StartupPath + "\safe.log", OpenMode.Append)
@@ -593,7 +608,7 @@ Public Class frmMain
                 FileOpen(99, Application.StartupPath + "\sauto.dat", OpenMode.Output)
                 Print(99, "auto")
                 FileClose(99)
-                objfso.CopyFile(My.Computer.FileSystem.CurrentDirectory & "\siauto.saf", "c:\autoexec.bat", True)
+                objfso.CopyFile(Application.StartupPath & "\siauto.saf", "c:\autoexec.bat", True)
 
                 If intLog = 1 Then
                     FileOpen(1, Application.StartupPath + "\safe.log", OpenMode.Append)
@@ -1044,6 +1059,8 @@ Public Class frmMain
             FileOpen(1, folder + "\Application Data\Mozilla\Firefox\profiles.ini", OpenMode.Input)
 
         End If
+        ' A file that does not open would leave EOF failing for ever under Resume Next.
+        If Err.Number <> 0 Then Exit Sub
 
         Do While Not EOF(1)
             LineText = LineInput(1)
@@ -1064,6 +1081,7 @@ Public Class frmMain
 
             FileOpen(1, folder + "\Application Data\Mozilla\Firefox\" + strProfile + "\prefs.js", OpenMode.Input)
         End If
+        If Err.Number <> 0 Then Exit Sub
 
         lsFireFox.Items.Clear()
         Do While Not EOF(1)
@@ -1091,6 +1109,7 @@ Public Class frmMain
             FileOpen(1, folder + "\Application Data\Mozilla\Firefox\profiles.ini", OpenMode.Input)
 
         End If
+        If Err.Number <> 0 Then Exit Sub
         Do While Not EOF(1)
             LineText = LineInput(1)
             findText = InStr(1, LineText, "Path=Profiles", CompareMethod.Binary)
@@ -1107,6 +1126,7 @@ Public Class frmMain
         Else
             FileOpen(1, folder + "\Application Data\Mozilla\Firefox\" + strProfile + "\prefs.js", OpenMode.Input)
         End If
+        If Err.Number <> 0 Then Exit Sub
 
         lsFireFox1.Items.Clear()
         Do While Not EOF(1)
@@ -1132,6 +1152,7 @@ Public Class frmMain
         Else
             FileOpen(1, folder + "\Application Data\Google\Chrome\User Data\Default\Preferences", OpenMode.Input)
         End If
+        If Err.Number <> 0 Then Exit Sub
 
         Do While Not EOF(1)
             LineText = LineInput(1)
@@ -1156,6 +1177,7 @@ Public Class frmMain
 
             FileOpen(1, folder + "\Application Data\Google\Chrome\User Data\Default\Preferences", OpenMode.Input)
         End If
+        If Err.Number <> 0 Then Exit Sub
 
         Do While Not EOF(1)
             LineText = LineInput(1)

@@ -5,6 +5,7 @@ Imports Microsoft.Win32
 Public Class MonitorTests
     Private Const HKCU As String = "HKEY_CURRENT_USER\"
     Private Const StartPage As String = "Software\Microsoft\Internet Explorer\Main"
+    Private Const ProxyKey As String = "Software\Microsoft\Windows\CurrentVersion\Internet Settings"
     Private ReadOnly HostsFile As String = Path.Combine(WindowsFolder, "system32/drivers/etc/hosts")
     Private ReadOnly SystemIni As String = Path.Combine(WindowsFolder, "system.ini")
     Private ReadOnly AutoexecBat As String = Path.Combine(Folder, "C:/autoexec.bat")
@@ -85,8 +86,10 @@ Public Class MonitorTests
         Registry.SetValue(HKCU & StartPage, "Start Page", "http://home.example/")
         Dim frm = StartMain()
         Registry.SetValue(HKCU & StartPage, "Start Page", "http://hijack.example/")
+        Registry.SetValue(HKCU & ProxyKey, "ProxyServer", "proxy.example:8080")
         Tick(frm.Timer1)
         Assert.Equal("http://home.example/", Registry.GetValue(HKCU & StartPage, "Start Page", Nothing))
+        Assert.Equal("", Registry.GetValue(HKCU & ProxyKey, "ProxyServer", Nothing))
         Assert.True(Logged("Browser setting change was blocked " & vbTab & HKCU & StartPage & "\Start Page\http://home.example/"))
     End Sub
 
@@ -114,6 +117,16 @@ Public Class MonitorTests
         Assert.Equal(firefox, File.ReadAllLines(strPrefs))
         Assert.True(Logged("Chrome Startup Page Change Blocked " & vbTab & """homepage"": ""http://hijack.example/"","))
         Assert.True(Logged("Firefox Startup Page Change Blocked " & vbTab & "user_pref(""browser.startup.homepage"", ""http://hijack.example/"");"))
+        Mimeria.intWarning = 0
+        File.Delete(strPreferences)
+        File.Delete(strPrefs)
+        Assert.True(Returns(Sub() Tick(frm.Timer1)))
+        Assert.True(Returns(AddressOf frm.ReLoadFiles))
+        File.Delete(Path.Combine(strFirefox, "profiles.ini"))
+        Assert.True(Returns(Sub()
+                                frm.ReLoadFiles()
+                                Tick(frm.Timer1)
+                            End Sub))
     End Sub
 
     <Fact>
@@ -124,6 +137,7 @@ Public Class MonitorTests
         Dim frm = StartMain()
         File.AppendAllText(HostsFile, "10.0.0.9 bank.example" & vbLf)
         File.AppendAllText(SystemIni, "shell=dropper.exe" & vbLf)
+        Environment.CurrentDirectory = WindowsFolder
         Tick(frm.Timer1)
         Assert.Equal(hosts, File.ReadAllLines(HostsFile))
         Assert.Equal(system, File.ReadAllLines(SystemIni))
@@ -136,6 +150,12 @@ Public Class MonitorTests
         Stage()
         Dim frm = StartMain()
         File.AppendAllText(AutoexecBat, "dropper.exe" & vbCrLf)
+        ' The working directory holds no saved copy; its C: and c: stand for drive C:.
+        Directory.CreateDirectory(Path.Combine(Folder, "elsewhere"))
+        For Each strDrive In {"C:", "c:"}
+            Process.Start("ln", "-sfn ../C: elsewhere/" & strDrive).WaitForExit()
+        Next
+        Environment.CurrentDirectory = Path.Combine(Folder, "elsewhere")
         Tick(frm.Timer1)
         Assert.Equal({"@echo off"}, File.ReadAllLines(AutoexecBat))
         Assert.True(Logged("Suspicious line blocked from being added to AUTOEXEC.BAT " & vbTab & "dropper.exe"))

@@ -120,4 +120,11 @@ Friend Module TestHost
         If Not File.Exists(LogFile) Then Return New String() {}
         Return File.ReadAllLines(LogFile)
     End Function
+
+    ''' <summary>Runs the steps on a thread of their own and tells whether they end within 10 s.</summary>
+    Friend Function Returns(ByVal steps As Threading.ThreadStart) As Boolean
+        Dim thrSteps As New Threading.Thread(steps) With {.IsBackground = True}
+        thrSteps.Start()
+        Return thrSteps.Join(10000)
+    End Function
 End Module
