@@ -1737,10 +1737,10 @@ Public Class frmMain
     Public Sub HKLMMain(ByVal intRegHive As Integer, ByVal strRegKey As String)
         Dim objItem As New ListViewItem
         On Error Resume Next
-        If Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strRegKey) Is Nothing Then
+        Dim forceReadReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strRegKey)
+        If forceReadReg Is Nothing Then
 
         Else
-            Dim forceReadReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strRegKey)
             ' The key is opened read-only. Each value name becomes one row: "HKLM", the key path,
             ' and the name.
             If forceReadReg.ValueCount > 0 Then
@@ -1765,10 +1765,10 @@ Public Class frmMain
     Public Sub HKCUMain(ByVal intRegHive As Integer, ByVal strRegKey As String)
         Dim objItem As New ListViewItem
         On Error Resume Next
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegKey) Is Nothing Then
+        Dim forceReadReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegKey)
+        If forceReadReg Is Nothing Then
 
         Else
-            Dim forceReadReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegKey)
             ' Same as HKLMMain, with rows tagged "HKCU".
             If forceReadReg.ValueCount > 0 Then
                 Dim value() As String = forceReadReg.GetValueNames()
@@ -1790,10 +1790,10 @@ Public Class frmMain
     Public Sub HKLMMain1(ByVal intRegHive As Integer, ByVal strRegKey As String)
         Dim objItem As New ListViewItem
         On Error Resume Next
-        If Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strRegKey) Is Nothing Then
+        Dim forceReadReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strRegKey)
+        If forceReadReg Is Nothing Then
 
         Else
-            Dim forceReadReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strRegKey)
             If forceReadReg.ValueCount > 0 Then
                 Dim value() As String = forceReadReg.GetValueNames()
                 If value.Length > 0 Then
@@ -1813,10 +1813,10 @@ Public Class frmMain
     Public Sub HKCUMain1(ByVal intRegHive As Integer, ByVal strRegKey As String)
         Dim objItem As New ListViewItem
         On Error Resume Next
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegKey) Is Nothing Then
+        Dim forceReadReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegKey)
+        If forceReadReg Is Nothing Then
 
         Else
-            Dim forceReadReg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegKey)
             If forceReadReg.ValueCount > 0 Then
                 Dim value() As String = forceReadReg.GetValueNames()
                 If value.Length > 0 Then
@@ -1840,9 +1840,11 @@ Public Class frmMain
         Dim objItem As New ListViewItem
         Dim strValue As String
         On Error Resume Next
-        If Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strRegKey) Is Nothing Then
+        Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strRegKey)
+        If regKey Is Nothing Then
 
         Else
+            regKey.Close()
             strValue = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\" + strRegKey, strRegValue, Nothing)
             If strValue <> "" Then
                 ' The full root name is stored so ResetRegValue can pass it straight to
@@ -1859,9 +1861,11 @@ Public Class frmMain
         Dim objItem As New ListViewItem
         Dim strValue As String
         On Error Resume Next
-        If Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strRegKey) Is Nothing Then
+        Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strRegKey)
+        If regKey Is Nothing Then
 
         Else
+            regKey.Close()
             strValue = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\" + strRegKey, strRegValue, Nothing)
             If strValue <> "" Then
                 objItem = lvBrowser1.Items.Add("HKEY_LOCAL_MACHINE\" + strRegKey, 0)
@@ -1883,9 +1887,11 @@ Public Class frmMain
         Dim objItem As New ListViewItem
         Dim strValue As String
         On Error Resume Next
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegKey) Is Nothing Then
+        Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegKey)
+        If regKey Is Nothing Then
 
         Else
+            regKey.Close()
             strValue = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" + strRegKey, strRegValue, Nothing)
             If strValue <> "" Then
                 objItem = lvBrowser.Items.Add("HKEY_CURRENT_USER\" + strRegKey, 0)
@@ -1899,9 +1905,11 @@ Public Class frmMain
         Dim objItem As New ListViewItem
         Dim strValue As String
         On Error Resume Next
-        If Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegKey) Is Nothing Then
+        Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(strRegKey)
+        If regKey Is Nothing Then
 
         Else
+            regKey.Close()
             strValue = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" + strRegKey, strRegValue, Nothing)
             If strValue <> "" Then
                 objItem = lvBrowser1.Items.Add("HKEY_CURRENT_USER\" + strRegKey, 0)
