@@ -1002,12 +1002,12 @@ Public Class frmMain
 
     Private Sub GetProcesses()
         Dim pProcess As Process
-        Dim pProcsss As Process()
+        Dim pProcesses As Process()
         On Error Resume Next
         lsProcesses.Items.Clear()
-        pProcsss = Process.GetProcesses
+        pProcesses = Process.GetProcesses
 
-        For Each pProcess In pProcsss
+        For Each pProcess In pProcesses
             lsProcesses.Items.Add(pProcess.ProcessName)
         Next
     End Sub
@@ -1373,12 +1373,12 @@ Public Class frmMain
 
     Private Sub GetProcesses1()
         Dim pProcess As Process
-        Dim pProcsss As Process()
+        Dim pProcesses As Process()
 
         lsProcesses1.Items.Clear()
-        pProcsss = Process.GetProcesses
+        pProcesses = Process.GetProcesses
 
-        For Each pProcess In pProcsss
+        For Each pProcess In pProcesses
             lsProcesses1.Items.Add(pProcess.ProcessName)
         Next
     End Sub
