@@ -10,10 +10,8 @@ Public Class frmLog
     Private Sub frmLog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim data As String
         Dim spl() As String
-        Dim cnt As Integer
         Dim lvt As New ListViewItem
         On Error Resume Next
-        cnt = 0
 
         ' File number 1 is also used by saving and Refresh, so it must be closed before another
         ' open. A missing safe.log sets Err, and the list stays empty.
@@ -23,7 +21,6 @@ Public Class frmLog
             Exit Sub
         End If
         Do Until EOF(1) = True
-            cnt = cnt + 1
             data = LineInput(1)
             ' Each line holds date, activity and target separated by tabs; any later fields are
             ' ignored.
@@ -78,10 +75,8 @@ Public Class frmLog
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim data As String
         Dim spl() As String
-        Dim cnt As Integer
         Dim lvt As New ListViewItem
         On Error Resume Next
-        cnt = 0
         ' The list is cleared first so a refresh replaces the rows instead of appending a second
         ' copy.
         Me.lv.Items.Clear()
@@ -91,7 +86,6 @@ Public Class frmLog
             Exit Sub
         End If
         Do Until EOF(1) = True
-            cnt = cnt + 1
             data = LineInput(1)
             spl = Split(data, vbTab)
             lvt = lv.Items.Add(spl(0), 0)

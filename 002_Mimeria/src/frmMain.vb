@@ -67,7 +67,6 @@ Public Class frmMain
         Dim objFSO As New Scripting.FileSystemObject
         Dim LineText As String, findText As String
         Dim strProfile As String
-        Dim strFile As String
         Dim folder As String
         On Error Resume Next
         strProfile = "none"
@@ -282,7 +281,6 @@ Public Class frmMain
 
         FileClose(1)
 
-        strUser = Environ("USERNAME")
         GetRegistrySettings1()
         GetProcesses1()
         GetBrowserSettings1()
@@ -350,7 +348,6 @@ Public Class frmMain
     ''' </summary>
     Private Sub CompareBrowser()
         Dim isFound As Boolean
-        Dim objfso As New Scripting.FileSystemObject
         On Error Resume Next
         Dim lsCount As Integer
         Dim lsCount1 As Integer
@@ -459,17 +456,14 @@ Public Class frmMain
     End Sub
     Private Sub CompareChrome()
         Dim isFound As Boolean
-        Dim objFSO As New Scripting.FileSystemObject
         Dim strList As String
         Dim strList1 As String
-        Dim folder As String
 
 
         On Error Resume Next
         isFound = False
         strList = ""
         strList1 = ""
-        folder = Environ("USERPROFILE")
 
         ' Each list holds only the first homepage line found, so only that line is compared.
         strList = lsChrome.Items(0).ToString
@@ -496,16 +490,13 @@ Public Class frmMain
     End Sub
     Private Sub CompareFireFox()
         Dim isFound As Boolean
-        Dim objFSO As New Scripting.FileSystemObject
         Dim strList As String
         Dim strList1 As String
-        Dim folder As String
 
         On Error Resume Next
         isFound = False
         strList = ""
         strList1 = ""
-        folder = Environ("USERPROFILE")
 
         ' Each list holds only the first browser.startup.homepage line, so only that line is
         ' compared.
@@ -631,7 +622,6 @@ Public Class frmMain
     ''' </summary>
     Private Sub CompareList()
         Dim isFound As Boolean
-        Dim objfso As New Scripting.FileSystemObject
 
         On Error Resume Next
         Dim lscount As Integer
@@ -641,9 +631,7 @@ Public Class frmMain
         Dim strHive As String
         Dim strKey As String
         Dim strValue As String
-        Dim strRoot As String
         Dim result As Long
-        strRoot = Environ("windir")
         ' intVirus starts at 0 on each tick. A deletion sets it to 1 so that Timer1_Tick then
         ' checks processes.
         intVirus = 0
@@ -704,7 +692,6 @@ Public Class frmMain
     ''' </summary>
     Private Sub CompareProcesses()
         Dim isFound As Boolean
-        Dim objfso As New Scripting.FileSystemObject
 
         On Error Resume Next
         Dim lscount As Integer
@@ -766,7 +753,6 @@ Public Class frmMain
     ''' Fills the baseline lists and views from the .saf files written by SaveFileInfo.
     ''' </summary>
     Private Sub LoadFileInfo()
-        Dim LineText As String
         On Error Resume Next
         Dim objItem As New ListViewItem
 
@@ -1048,7 +1034,6 @@ Public Class frmMain
     Private Sub GetFireFox()
         Dim LineText As String, findText As String
         Dim strProfile As String
-        Dim strFile As String
         Dim folder As String
         On Error Resume Next
         strProfile = "none"
@@ -1098,7 +1083,6 @@ Public Class frmMain
     Private Sub GetFireFox1()
         Dim LineText As String, findText As String
         Dim strProfile As String
-        Dim strFile As String
         Dim folder As String
         On Error Resume Next
         strProfile = "none"
@@ -1434,9 +1418,7 @@ Public Class frmMain
     ''' next baseline step.
     ''' </summary>
     Private Sub GetAutoFile1()
-        Dim strDirectory As String
 
-        strDirectory = Environ("windir")
         lsAuto1.Items.Clear()
         FileOpen(1, "C:\autoexec.bat", OpenMode.Input)
         Do While Not EOF(1)
@@ -1701,7 +1683,6 @@ Public Class frmMain
             FileOpen(1, Application.StartupPath & "\config.dll", OpenMode.Output)
             PrintLine(1, "FirstRun=1")
             FileClose(1)
-            strUser = Environ("USERNAME")
             GetRegistrySettings1()
             GetProcesses1()
             GetBrowserSettings1()
