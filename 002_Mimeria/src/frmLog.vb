@@ -58,7 +58,7 @@ Public Class frmLog
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         On Error Resume Next
-        Dim res As String
+        Dim res As MsgBoxResult
         res = MsgBox("Are you sure you want to cler the log file (this cannot be undone once it is complete)?", MsgBoxStyle.YesNo, "Clear Log File - Confirm")
         If res = vbYes Then
             ' The file is deleted rather than emptied, so the next load finds no file and shows an

@@ -17,7 +17,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub RestoreChrome()
         Dim objFSO As New Scripting.FileSystemObject
-        Dim LineText As String, findText As String
+        Dim LineText As String, findText As Integer
         Dim folder As String
         On Error Resume Next
         folder = Environ("USERPROFILE")
@@ -65,7 +65,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub RestoreFireFox()
         Dim objFSO As New Scripting.FileSystemObject
-        Dim LineText As String, findText As String
+        Dim LineText As String, findText As Integer
         Dim strProfile As String
         Dim folder As String
         On Error Resume Next
@@ -1032,7 +1032,7 @@ Public Class frmMain
     ''' Reads the first homepage line of prefs.js into lsFireFox.
     ''' </summary>
     Private Sub GetFireFox()
-        Dim LineText As String, findText As String
+        Dim LineText As String, findText As Integer
         Dim strProfile As String
         Dim folder As String
         On Error Resume Next
@@ -1081,7 +1081,7 @@ Public Class frmMain
         FileClose(1)
     End Sub
     Private Sub GetFireFox1()
-        Dim LineText As String, findText As String
+        Dim LineText As String, findText As Integer
         Dim strProfile As String
         Dim folder As String
         On Error Resume Next
@@ -1125,7 +1125,7 @@ Public Class frmMain
         FileClose(1)
     End Sub
     Private Sub GetChrome()
-        Dim LineText As String, findText As String
+        Dim LineText As String, findText As Integer
         Dim folder As String
         On Error Resume Next
         folder = Environ("USERPROFILE")
@@ -1150,7 +1150,7 @@ Public Class frmMain
 
     End Sub
     Private Sub GetChrome1()
-        Dim LineText As String, findText As String
+        Dim LineText As String, findText As Integer
         Dim folder As String
         On Error Resume Next
         folder = Environ("USERPROFILE")

@@ -13,7 +13,7 @@ Public Class frmSettings
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim Response As String
+        Dim Response As MsgBoxResult
 
         Response = MsgBox("Are you sure you want to revert to the Default Settings?", MsgBoxStyle.YesNo, "Confirm Defaults")
         If Response = MsgBoxResult.No Then
