@@ -233,7 +233,7 @@ Public Class frmMain
     End Function
     Private Sub LoadSettings()
         Dim strLine As String
-        Dim strParse As Integer
+        Dim eqSign As Integer
         On Error Resume Next
         FileOpen(1, Application.StartupPath & "\safe.ini", OpenMode.Input)
         strLine = LineInput(1)
@@ -241,29 +241,29 @@ Public Class frmMain
         ' browser, host, system, services, warning, silent, log. Each value is the text after the
         ' first "=". A line without "=" gives InStr 0, so the whole line becomes the value. A
         ' missing file leaves the current settings unchanged.
-        strParse = InStr(strLine, "=")
-        intStartup = Mid(strLine, strParse + 1)
+        eqSign = InStr(strLine, "=")
+        intStartup = Mid(strLine, eqSign + 1)
         strLine = LineInput(1)
-        strParse = InStr(strLine, "=")
-        intBrowser = Mid(strLine, strParse + 1)
+        eqSign = InStr(strLine, "=")
+        intBrowser = Mid(strLine, eqSign + 1)
         strLine = LineInput(1)
-        strParse = InStr(strLine, "=")
-        intHost = Mid(strLine, strParse + 1)
+        eqSign = InStr(strLine, "=")
+        intHost = Mid(strLine, eqSign + 1)
         strLine = LineInput(1)
-        strParse = InStr(strLine, "=")
-        intSystem = Mid(strLine, strParse + 1)
+        eqSign = InStr(strLine, "=")
+        intSystem = Mid(strLine, eqSign + 1)
         strLine = LineInput(1)
-        strParse = InStr(strLine, "=")
-        intServices = Mid(strLine, strParse + 1)
+        eqSign = InStr(strLine, "=")
+        intServices = Mid(strLine, eqSign + 1)
         strLine = LineInput(1)
-        strParse = InStr(strLine, "=")
-        intWarning = Mid(strLine, strParse + 1)
+        eqSign = InStr(strLine, "=")
+        intWarning = Mid(strLine, eqSign + 1)
         strLine = LineInput(1)
-        strParse = InStr(strLine, "=")
-        intSilent = Mid(strLine, strParse + 1)
+        eqSign = InStr(strLine, "=")
+        intSilent = Mid(strLine, eqSign + 1)
         strLine = LineInput(1)
-        strParse = InStr(strLine, "=")
-        intLog = Mid(strLine, strParse + 1)
+        eqSign = InStr(strLine, "=")
+        intLog = Mid(strLine, eqSign + 1)
         FileClose()
     End Sub
     ''' <summary>
