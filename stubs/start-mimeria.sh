@@ -6,8 +6,8 @@
 # when there is none.
 set -eu
 stubs=$(cd "$(dirname "$0")" && pwd)
-out="$stubs/../002_Mimeria/src/bin/Debug/net48"
-[ -f "$out/Mimeria.exe" ] || dotnet build "$stubs/../002_Mimeria/src/Mimeria.vbproj" -nologo -v q
+out="$stubs/../src/Mimeria/bin/Debug/net48"
+[ -f "$out/Mimeria.exe" ] || dotnet build "$stubs/../src/Mimeria/Mimeria.vbproj" -nologo -v q
 cd "$out"
 mkdir -p C:
 [ -e c: ] || ln -s C: c:
